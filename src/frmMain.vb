@@ -87,14 +87,14 @@ Public Class frmMain
                     pvDirectory = New DirectoryInfo(psFileName)
                     pvFiles = pvDirectory.GetFiles()
                     pvDirectories = pvDirectory.GetDirectories()
-                    If psFileName.EndsWith("\") Then
+                    If psFileName.EndsWith(Path.DirectorySeparatorChar) Then
                         lsPath = psFileName
                     Else
-                        lsPath = psFileName & "\"
+                        lsPath = psFileName & Path.DirectorySeparatorChar
                     End If
                     liUpperBound = pvFiles.GetLength(0) - 1
                     For liFileCount = 0 To liUpperBound
-                        psError &= AddFile(lsPath & pvFiles(liFileCount).ToString, 2)
+                        psError &= AddFile(lsPath & pvFiles(liFileCount).Name, 2)
                         StatusLoading(liFileCount + 1, liUpperBound + 1)
                         Application.DoEvents()
                     Next liFileCount
@@ -102,9 +102,9 @@ Public Class frmMain
                         ' Without recursion a subfolder is passed with 2, so it fails as an image
                         ' and is dropped without an error.
                         If phRecurseDirectories = 0 Then
-                            psError &= AddFile(lsPath & pvSubDirectory.ToString, 2)
+                            psError &= AddFile(lsPath & pvSubDirectory.Name, 2)
                         Else
-                            psError &= AddFile(lsPath & pvSubDirectory.ToString, phRecurseDirectories)
+                            psError &= AddFile(lsPath & pvSubDirectory.Name, phRecurseDirectories)
                         End If
                     Next
                 Catch exDirectory
@@ -230,11 +230,13 @@ Public Class frmMain
 
     Private Sub treFiles_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles treFiles.AfterSelect
         Try
-            ' The previous preview is disposed first so its file is not left locked.
+            ' The new picture is opened before the previous preview is disposed, so a file that can
+            ' no longer be opened leaves a valid preview to paint; disposing frees the previous file.
+            Dim cpvNewImage As Image = New Bitmap(treFiles.SelectedNode.FullPath)
             If Not (imgPreview.Image Is Nothing) Then
                 imgPreview.Image.Dispose()
             End If
-            imgPreview.Image = New Bitmap(treFiles.SelectedNode.FullPath)
+            imgPreview.Image = cpvNewImage
             ' Fitted without the adaptive swap so the preview stays within the original preview
             ' box.
             imgPreview.Size = ResizeDimensions(imgPreview.Image.Size, fvDefaultImageSize, False)
@@ -283,7 +285,7 @@ Public Class frmMain
         ' The designer size becomes the smallest size the form can be dragged to.
         MinimumSize = Size
         ' Keeps the trailing backslash, e.g. "C:\App\", so file names can be appended directly.
-        fsAppPath = Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf("\") + 1)
+        fsAppPath = Application.ExecutablePath.Substring(0, Application.ExecutablePath.LastIndexOf(Path.DirectorySeparatorChar) + 1)
         mnuContextRemoveCustom.Visible = False
         lblImageQualityValue.Text = sldImageQuality.Value.ToString
         'Initialize variables
@@ -372,7 +374,7 @@ Public Class frmMain
                 txtOutputFolder.Text = CType(e.Data.GetData(DataFormats.FileDrop), String())(0)
                 ' A dropped file is replaced by its folder by cutting from the last backslash:
                 ' "C:\Pics\a.jpg" becomes "C:\Pics".
-                txtOutputFolder.Text = txtOutputFolder.Text.Remove(txtOutputFolder.Text.LastIndexOf("\"), txtOutputFolder.TextLength - txtOutputFolder.Text.LastIndexOf("\"))
+                txtOutputFolder.Text = txtOutputFolder.Text.Remove(txtOutputFolder.Text.LastIndexOf(Path.DirectorySeparatorChar), txtOutputFolder.TextLength - txtOutputFolder.Text.LastIndexOf(Path.DirectorySeparatorChar))
             End If
             txtOutputFolder.SelectionStart = txtOutputFolder.TextLength
         End If
@@ -587,10 +589,10 @@ Public Class frmMain
         End Try
         '-Get and check the album directory
         If IsDir(txtOutputFolder.Text) Then
-            If Not txtOutputFolder.Text.EndsWith("\") Then
-                lsAlbumDir = txtOutputFolder.Text & "\album_files\"
+            If Not txtOutputFolder.Text.EndsWith(Path.DirectorySeparatorChar) Then
+                lsAlbumDir = txtOutputFolder.Text & Path.DirectorySeparatorChar & "album_files" & Path.DirectorySeparatorChar
             Else
-                lsAlbumDir = txtOutputFolder.Text & "album_files\"
+                lsAlbumDir = txtOutputFolder.Text & "album_files" & Path.DirectorySeparatorChar
             End If
             ' Output goes into an album_files subfolder, created on first use.
             If Not IsDir(lsAlbumDir) Then
@@ -614,7 +616,7 @@ Public Class frmMain
                 End If
                 cpvImage = New Bitmap(treFiles.Nodes.Item(liFileNumber).FullPath)
                 'Get file name
-                liPosition1 = treFiles.Nodes.Item(liFileNumber).FullPath.LastIndexOf("\") + 1
+                liPosition1 = treFiles.Nodes.Item(liFileNumber).FullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1
                 ' Keeps the text between the last backslash and the last dot and adds .jpg:
                 ' "C:\Pics\beach.png" becomes "beach.jpg". Sources sharing a base name write the
                 ' same output file. A name with no dot after the last backslash makes Substring
@@ -657,6 +659,7 @@ Public Class frmMain
                 End If
                 'Create and save the thumbnail
                 lvImageFinalSize = ResizeDimensions(cpvImage.Size, lvThumbMaxSize, True)
+                If Not chkThumbAspectRatio.Checked Then lvImageFinalSize = lvThumbMaxSize
                 ' Thumbnails always use the adaptive fit, whatever the Adaptive box says, and
                 ' share the image quality setting.
                 If SavePicture(ResizePicture(cpvImage, lvImageFinalSize), lsAlbumDir & "TN_" & lsFileName, ImageFormat.Jpeg, sldImageQuality.Value) = False Then
@@ -693,9 +696,9 @@ Public Class frmMain
         End If
         ' Opened for append, so earlier content of album.html stays ahead of what is written here
         ' and a second run adds to it.
-        lsAlbumFileHtml = New StreamWriter(txtOutputFolder.Text & "\album.html", True)
+        lsAlbumFileHtml = New StreamWriter(txtOutputFolder.Text & Path.DirectorySeparatorChar & "album.html", True)
         ' page_01.htm is replaced on each run.
-        lsAlbumFirstPage = New StreamWriter(txtOutputFolder.Text & "\album_files\page_01.htm", False)
+        lsAlbumFirstPage = New StreamWriter(txtOutputFolder.Text & Path.DirectorySeparatorChar & "album_files" & Path.DirectorySeparatorChar & "page_01.htm", False)
 
         '--- album.html ---
         lsAlbumFileHtml.Write("<h2>Welcome to the " & txtAlbumTitle.Text & " Photo Album</h2>" & ControlChars.NewLine)
@@ -746,8 +749,8 @@ Public Class frmMain
     ''' target counts as a failure.
     ''' </summary>
     Public Function CopyFiles(ByVal psSourceDir As String, ByVal psDestDir As String, Optional ByVal psPattern As String = "*.*", Optional ByVal pfOverwrite As Boolean = False, Optional ByVal psRemoveFromName As String = "") As Boolean
-        If Not psDestDir.EndsWith("\") Then
-            psDestDir &= "\"
+        If Not psDestDir.EndsWith(Path.DirectorySeparatorChar) Then
+            psDestDir &= Path.DirectorySeparatorChar
         End If
         Dim pfResult As Boolean
         Dim liUpperBound As Integer
