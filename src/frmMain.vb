@@ -698,7 +698,7 @@ Public Class frmMain
         ' and a second run adds to it.
         lsAlbumFileHtml = New StreamWriter(txtOutputFolder.Text & Path.DirectorySeparatorChar & "album.html", True)
         ' page_01.htm is replaced on each run.
-        lsAlbumFirstPage = New StreamWriter(txtOutputFolder.Text & Path.DirectorySeparatorChar & "album_files" & Path.DirectorySeparatorChar & "page_01.htm", False)
+        lsAlbumFirstPage = New StreamWriter(lsAlbumDir & "page_01.htm", False)
 
         '--- album.html ---
         lsAlbumFileHtml.Write("<h2>Welcome to the " & txtAlbumTitle.Text & " Photo Album</h2>" & ControlChars.NewLine)
