@@ -526,6 +526,7 @@ Public Class frmMain
     ''' </summary>
     Private Sub cmdCreateAlbum_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCreateAlbum.Click
         Dim cpvImage As Image
+        Dim cpvResized As Image
         Dim liPosition1 As Integer
         Dim liPosition2 As Integer
         Dim liFileNumber As Integer
@@ -628,26 +629,28 @@ Public Class frmMain
                 lsJsString &= """" & lsFileName & """, " & ControlChars.NewLine
                 lsSavedImageName = lsAlbumDir & lsFileName
                 'If necessary, re-size and save full image
-                If cpvImage.Width > lvImageMaxSize.Width Or _
-                   cpvImage.Height > lvImageMaxSize.Height Or _
-                   (chkImageAdaptive.Checked = True And _
+                If (cpvImage.Width > lvImageMaxSize.Width Or _
+                   cpvImage.Height > lvImageMaxSize.Height) And _
+                   (chkImageAdaptive.Checked = False Or _
                    (cpvImage.Width > lvImageMaxSize.Height Or _
                     cpvImage.Height > lvImageMaxSize.Width)) Then
                     'Resizing is necessary
                     If treFiles.Nodes.Item(liFileNumber).FullPath = lsSavedImageName Then
                         lsError &= ControlChars.NewLine & "Could not save: " & lsSavedImageName
                     End If
-                    ' Reached when either side exceeds its limit or, with Adaptive on, exceeds the
-                    ' swapped limit.
+                    ' Reached when either side exceeds its limit and, with Adaptive on, also exceeds
+                    ' the swapped limit, so the fit below never enlarges.
                     lvImageFinalSize = ResizeDimensions(cpvImage.Size, lvImageMaxSize, chkImageAdaptive.Checked)
                     ' giSIZEXY is a flat list of width, height pairs, so image i's size sits at 2i
                     ' and 2i+1.
                     lsJsString2 &= lvImageFinalSize.Width.ToString & ", " & lvImageFinalSize.Height.ToString & ", " & ControlChars.NewLine
-                    If SavePicture(ResizePicture(cpvImage, lvImageFinalSize), lsSavedImageName, ImageFormat.Jpeg, sldImageQuality.Value) Then
+                    cpvResized = ResizePicture(cpvImage, lvImageFinalSize)
+                    If SavePicture(cpvResized, lsSavedImageName, ImageFormat.Jpeg, sldImageQuality.Value) Then
                         liFiles += 1
                     Else
                         lsError &= ControlChars.NewLine & "Could not save: " & lsSavedImageName
                     End If
+                    If Not cpvResized Is cpvImage Then cpvResized.Dispose()
                 Else
                     'Resizing/reformatting is not necessary
                     lsJsString2 &= cpvImage.Width.ToString & ", " & cpvImage.Height.ToString & ", " & ControlChars.NewLine
@@ -662,18 +665,22 @@ Public Class frmMain
                 If Not chkThumbAspectRatio.Checked Then lvImageFinalSize = lvThumbMaxSize
                 ' Thumbnails always use the adaptive fit, whatever the Adaptive box says, and
                 ' share the image quality setting.
-                If SavePicture(ResizePicture(cpvImage, lvImageFinalSize), lsAlbumDir & "TN_" & lsFileName, ImageFormat.Jpeg, sldImageQuality.Value) = False Then
+                cpvResized = ResizePicture(cpvImage, lvImageFinalSize)
+                If SavePicture(cpvResized, lsAlbumDir & "TN_" & lsFileName, ImageFormat.Jpeg, sldImageQuality.Value) = False Then
                     lsError &= ControlChars.NewLine & "Could not save thumbnail: TN_" & lsSavedImageName
                 End If
+                If Not cpvResized Is cpvImage Then cpvResized.Dispose()
             Catch
                 lsError &= ControlChars.NewLine & "Could not open: " & treFiles.Nodes.Item(liFileNumber).FullPath
             End Try
         Next liFileNumber
-        ' Each entry ends with a comma, a space and CrLf, 4 characters in all. So this cuts the
-        ' last separator before closing the array, and relies on at least one entry having been
-        ' added.
-        lsJsString = lsJsString.Remove(lsJsString.Length - 4, 4) & ");" & ControlChars.CrLf
-        lsJsString2 = lsJsString2.Remove(lsJsString2.Length - 4, 4) & ");"
+        If Not cpvImage Is Nothing Then
+            cpvImage.Dispose()
+        End If
+        ' Each entry ends with a comma, a space and CrLf. So this trims the last separator, if
+        ' any entry was added, before closing the array.
+        lsJsString = lsJsString.TrimEnd(","c, " "c, ControlChars.Cr, ControlChars.Lf) & ");" & ControlChars.CrLf
+        lsJsString2 = lsJsString2.TrimEnd(","c, " "c, ControlChars.Cr, ControlChars.Lf) & ");"
         'The photos.js file must be written otherwise nothing will work
         lsAlbumFile = New StreamWriter(lsAlbumDir & "photos.js", False)
         lsAlbumFile.Write("// Constant variables that are required by ""album.js"", but vary from album to album" & ControlChars.NewLine & _
@@ -686,10 +693,10 @@ Public Class frmMain
             MessageBox.Show("The following errors occurred during processing:" & lsError, "Error...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         End If
 
-        ' And is not short-circuited, so both copies always run and the message shows only when
-        ' both fail. .gpat files go to the output folder and .gpac files into album_files, with
+        ' Or is not short-circuited, so both copies always run and the message shows when either
+        ' fails. .gpat files go to the output folder and .gpac files into album_files, with
         ' that extension removed from the name. E.g. a template x.css.gpac arrives as x.css.
-        If CopyFiles(fsAppPath, txtOutputFolder.Text, "*.gpat", True, ".gpat") = False And _
+        If CopyFiles(fsAppPath, txtOutputFolder.Text, "*.gpat", True, ".gpat") = False Or _
            CopyFiles(fsAppPath, lsAlbumDir, "*.gpac", True, ".gpac") = False Then
             'Error copying file...
             MessageBox.Show("Error copying album template file. Unable to create or overwrite destination file.", "Error...", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -710,11 +717,13 @@ Public Class frmMain
         ' quote. Then it drops the closing quote, ")", ";" and CrLf from the end. Finally it adds
         ' the separator back so every name ends with it. With a.jpg and b.jpg the text becomes:
         ' a.jpg", CrLf "b.jpg", CrLf " and each pass below takes the text before the 6-character
-        ' separator and removes both.
-        lsJsString3 = lsJsString
-        lsJsString3 = lsJsString3.Remove(0, 26)
-        lsJsString3 = lsJsString3.Remove(lsJsString3.Length - 5, 5)
-        lsJsString3 &= """, " & ControlChars.NewLine & """"
+        ' separator and removes both. With no image saved the list is not read.
+        If liFiles > 0 Then
+            lsJsString3 = lsJsString
+            lsJsString3 = lsJsString3.Remove(0, 26)
+            lsJsString3 = lsJsString3.Remove(lsJsString3.Length - 5, 5)
+            lsJsString3 &= """, " & ControlChars.NewLine & """"
+        End If
         liPosition2 = 0
         ' Five thumbnails per table row. The inner check stops at liFiles, the count of full
         ' images saved.

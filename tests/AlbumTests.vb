@@ -52,6 +52,15 @@ Public Class AlbumTests
             form.chkThumbAspectRatio.Checked = False
             Assert.Empty(CreateAlbum(form))
             Assert.Equal(New Size(128, 96), SizeOf(Path.Combine(files, "TN_tall.jpg")))
+
+            ' When no listed image can be opened any more, the errors are reported and photos.js
+            ' holds empty arrays.
+            For Each image As String In Listed(form)
+                File.Delete(image)
+            Next
+            Assert.Equal({"Error..."}, CreateAlbum(form))
+            script = File.ReadAllText(Path.Combine(files, "photos.js"))
+            Assert.Contains("var gsIMAGES = new Array();" & ControlChars.CrLf & "var giSIZEXY = new Array();", script)
         End Using
     End Sub
 
