@@ -557,7 +557,7 @@ Public Class frmMain
             ' AllowThousands accepts "1,024" as 1024 under the current culture. Signs are not
             ' allowed, so "-5" is rejected. All four limits are checked before anything is
             ' written.
-            lvImageMaxSize.Width = Int32.Parse(CType(txtImageSizeX.Text, String), NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowThousands)
+            lvImageMaxSize.Width = Int32.Parse(txtImageSizeX.Text, NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowThousands)
         Catch
             MessageBox.Show("Please use only positive, whole numbers for the Maximum Image Size.", "Error...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             txtImageSizeX.Focus()
@@ -565,7 +565,7 @@ Public Class frmMain
             Exit Sub
         End Try
         Try
-            lvImageMaxSize.Height = Int32.Parse(CType(txtImageSizeY.Text, String), NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowThousands)
+            lvImageMaxSize.Height = Int32.Parse(txtImageSizeY.Text, NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowThousands)
         Catch
             MessageBox.Show("Please use only positive, whole numbers for the Maximum Image Size.", "Error...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             txtImageSizeY.Focus()
@@ -573,7 +573,7 @@ Public Class frmMain
             Exit Sub
         End Try
         Try
-            lvThumbMaxSize.Width = Int32.Parse(CType(txtThumbSizeX.Text, String), NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowThousands)
+            lvThumbMaxSize.Width = Int32.Parse(txtThumbSizeX.Text, NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowThousands)
         Catch
             MessageBox.Show("Please use only positive, whole numbers for the Maximum Thumbnail Size.", "Error...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             txtThumbSizeX.Focus()
@@ -581,7 +581,7 @@ Public Class frmMain
             Exit Sub
         End Try
         Try
-            lvThumbMaxSize.Height = Int32.Parse(CType(txtThumbSizeY.Text, String), NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowThousands)
+            lvThumbMaxSize.Height = Int32.Parse(txtThumbSizeY.Text, NumberStyles.AllowLeadingWhite Or NumberStyles.AllowTrailingWhite Or NumberStyles.AllowThousands)
         Catch
             MessageBox.Show("Please use only positive, whole numbers for the Maximum Thumbnail Size.", "Error...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             txtThumbSizeY.Focus()
