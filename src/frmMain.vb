@@ -243,8 +243,8 @@ Public Class frmMain
             CenterPreview()
             StatusDisplaying()
         Catch ex As Exception
-            MessageBox.Show("The following image can no longer be opened:" & Chr(13) & Chr(10) & _
-                            treFiles.SelectedNode.FullPath & Chr(13) & Chr(10) & Chr(13) & Chr(10) & _
+            MessageBox.Show("The following image can no longer be opened:" & ControlChars.CrLf & _
+                            treFiles.SelectedNode.FullPath & ControlChars.CrLf & ControlChars.CrLf & _
                             "It will be removed from this list.", "Sorry...", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ' Removing the node runs DefaultImage, which selects another node and so re-enters
             ' this handler.
@@ -333,7 +333,7 @@ Public Class frmMain
     '- Presentation layer support methods
     '------------------------------------------------------------------------------
     Private Sub cmdAddFolder_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAddFolder.Click
-        dlgFolders.Description = Chr(13) & Chr(10) & "Select a folder containing images:"
+        dlgFolders.Description = ControlChars.CrLf & "Select a folder containing images:"
         dlgFolders.ShowNewFolderButton = False
         If dlgFolders.ShowDialog = DialogResult.Cancel Then Exit Sub
         Dim phDirectories As Int16
@@ -385,7 +385,7 @@ Public Class frmMain
             dlgFolders.SelectedPath = txtOutputFolder.Text
         End If
         dlgFolders.SelectedPath = txtOutputFolder.Text
-        dlgFolders.Description = Chr(13) & Chr(10) & "The Photo Album will be saved in the folder you select:"
+        dlgFolders.Description = ControlChars.CrLf & "The Photo Album will be saved in the folder you select:"
         dlgFolders.ShowNewFolderButton = True
         If dlgFolders.ShowDialog = DialogResult.OK Then
             txtOutputFolder.Text = dlgFolders.SelectedPath
@@ -785,7 +785,7 @@ Public Class frmMain
         ' Reads the colour set by sldImageQuality_ValueChanged to tell whether the warning is
         ' showing.
         If Color.DarkRed.Equals(lblImageQualityValue.ForeColor) Then
-            MessageBox.Show("Values lower than 25 can result in extremely poor quality images." & Chr(13) & Chr(10) & "Values of 50 or more will produce better results.", "Notice...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            MessageBox.Show("Values lower than 25 can result in extremely poor quality images." & ControlChars.CrLf & "Values of 50 or more will produce better results.", "Notice...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         End If
     End Sub
 
