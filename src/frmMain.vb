@@ -437,7 +437,6 @@ Public Class frmMain
     ''' Requires a selected node and a preview image.
     ''' </summary>
     Public Sub StatusDisplaying()
-        Dim liPosition As Integer = treFiles.SelectedNode.FullPath.LastIndexOf("\")
         panOperation.Text = "Displaying Image..."
         panProgress.Text = (treFiles.SelectedNode.Index + 1).ToString & " of " & treFiles.GetNodeCount(False).ToString
         panDescription.Text = "Dimensions: " & imgPreview.Image.Width.ToString & " x " & imgPreview.Image.Height.ToString & " pixels "
