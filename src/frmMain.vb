@@ -149,11 +149,11 @@ Public Class frmMain
 
     ''' <summary>
     ''' Returns the largest size with the source aspect ratio that fits in pvNewSize. E.g. 1600x1200
-    ''' into 800x600: 600*1.333 = 800 fits, giving 800x600. With psAdaptive the limits are also
+    ''' into 800x600: 600*1.333 = 800 fits, giving 800x600. With pfAdaptive the limits are also
     ''' tried swapped and the larger area wins, with ties keeping the unswapped fit. 1200x1600 into
     ''' 800x600 gives 450x600 normally but 600x800 swapped, so 600x800 is returned.
     ''' </summary>
-    Public Function ResizeDimensions(ByVal pvImageSize As Size, ByVal pvNewSize As Size, Optional ByVal psAdaptive As Boolean = True) As Size
+    Public Function ResizeDimensions(ByVal pvImageSize As Size, ByVal pvNewSize As Size, Optional ByVal pfAdaptive As Boolean = True) As Size
         Dim ldRatio As Double = pvImageSize.Width / pvImageSize.Height
         Dim lvSize As Size
         If pvNewSize.Height * ldRatio <= pvNewSize.Width Then
@@ -165,7 +165,7 @@ Public Class frmMain
         End If
         Dim lvRotatedSize As Size
         Dim lvResult As Size
-        If psAdaptive Then
+        If pfAdaptive Then
             'Try the rotated limits and keep the larger result
             lvRotatedSize = Me.ResizeDimensions(pvImageSize, New Size(pvNewSize.Height, pvNewSize.Width), False)
             If lvSize.Width * lvSize.Height >= lvRotatedSize.Width * lvRotatedSize.Height Then
@@ -337,15 +337,15 @@ Public Class frmMain
         dlgFolders.ShowNewFolderButton = False
         If dlgFolders.ShowDialog = DialogResult.Cancel Then Exit Sub
         Dim phDirectories As Int16
-        Dim ppsError As String
+        Dim psError As String
         If chkRecurseSubdirectories.Checked Then
             phDirectories = 1
         Else
             phDirectories = 0
         End If
-        ppsError = AddFile(dlgFolders.SelectedPath, phDirectories)
-        If ppsError.Length > 0 Then
-            MessageBox.Show(("The following files could not be opened as images:" & ppsError), "Sorry...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        psError = AddFile(dlgFolders.SelectedPath, phDirectories)
+        If psError.Length > 0 Then
+            MessageBox.Show(("The following files could not be opened as images:" & psError), "Sorry...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         End If
         DefaultImage()
     End Sub
@@ -536,9 +536,9 @@ Public Class frmMain
         Dim lsJsString3 As String
         Dim lsSavedImageName As String
         Dim lsAlbumDir As String
-        Dim lsAlbumFile As StreamWriter
-        Dim lsAlbumFileHtml As StreamWriter
-        Dim lsAlbumFirstPage As StreamWriter
+        Dim lvAlbumFile As StreamWriter
+        Dim lvAlbumFileHtml As StreamWriter
+        Dim lvAlbumFirstPage As StreamWriter
         Dim lsError As String
         Dim lvImageMaxSize As Size
         Dim lvThumbMaxSize As Size
@@ -681,13 +681,13 @@ Public Class frmMain
         lsJsString = lsJsString.TrimEnd(","c, " "c, ControlChars.Cr, ControlChars.Lf) & ");" & ControlChars.CrLf
         lsJsString2 = lsJsString2.TrimEnd(","c, " "c, ControlChars.Cr, ControlChars.Lf) & ");"
         'The photos.js file must be written otherwise nothing will work
-        lsAlbumFile = New StreamWriter(lsAlbumDir & "photos.js", False)
-        lsAlbumFile.Write("// Constant variables that are required by ""album.js"", but vary from album to album" & ControlChars.NewLine & _
+        lvAlbumFile = New StreamWriter(lsAlbumDir & "photos.js", False)
+        lvAlbumFile.Write("// Constant variables that are required by ""album.js"", but vary from album to album" & ControlChars.NewLine & _
                             ControlChars.Tab & ControlChars.Tab & "var gsDEFAULT_IMAGE = ""0"";" & ControlChars.NewLine & _
                             ControlChars.Tab & ControlChars.Tab & "var gsDEFAULT_HOME = ""album.html"";" & ControlChars.NewLine & _
                             ControlChars.Tab & ControlChars.Tab & "var gsDEFAULT_OTHER = """";" & ControlChars.NewLine)
-        lsAlbumFile.Write(lsJsString & lsJsString2)
-        lsAlbumFile.Close()
+        lvAlbumFile.Write(lsJsString & lsJsString2)
+        lvAlbumFile.Close()
         If lsError.Length > 0 Then
             MessageBox.Show("The following errors occurred during processing:" & lsError, "Error...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         End If
@@ -702,15 +702,15 @@ Public Class frmMain
         End If
         ' Opened for append, so earlier content of album.html stays ahead of what is written here
         ' and a second run adds to it.
-        lsAlbumFileHtml = New StreamWriter(txtOutputFolder.Text & Path.DirectorySeparatorChar & "album.html", True)
+        lvAlbumFileHtml = New StreamWriter(txtOutputFolder.Text & Path.DirectorySeparatorChar & "album.html", True)
         ' page_01.htm is replaced on each run.
-        lsAlbumFirstPage = New StreamWriter(lsAlbumDir & "page_01.htm", False)
+        lvAlbumFirstPage = New StreamWriter(lsAlbumDir & "page_01.htm", False)
 
         '--- album.html ---
-        lsAlbumFileHtml.Write("<h2>Welcome to the " & txtAlbumTitle.Text & " Photo Album</h2>" & ControlChars.NewLine)
+        lvAlbumFileHtml.Write("<h2>Welcome to the " & txtAlbumTitle.Text & " Photo Album</h2>" & ControlChars.NewLine)
 
         '--- page_01.html ---
-        lsAlbumFirstPage.Write("<!DOCTYPE HTML PUBLIC ""-//W3C//DTD HTML 3.2 Final//EN"">" & ControlChars.NewLine & _
+        lvAlbumFirstPage.Write("<!DOCTYPE HTML PUBLIC ""-//W3C//DTD HTML 3.2 Final//EN"">" & ControlChars.NewLine & _
                         "<html><head><meta http-equiv=""Content-Type"" content=""text/html; charset=us-ascii""><title>Photo Album</title></head><body bgcolor=""#BBBBBB""><h2>Welcome to the " & txtAlbumTitle.Text & " Photo Album</h2><table align=""center""><tr>" & ControlChars.NewLine)
         ' Cuts the 25-character "var gsIMAGES = new Array(" prefix and the first name's opening
         ' quote. Then it drops the closing quote, ")", ";" and CrLf from the end. Finally it adds
@@ -733,20 +733,20 @@ Public Class frmMain
                     lsThumbName = lsJsString3.Substring(0, liPosition2)
                     lsJsString3 = lsJsString3.Remove(0, liPosition2 + 6)
                     'Album page 1 table cell code
-                    lsAlbumFirstPage.Write("<td align=""center"" valign=""middle""><a href=""" & lsThumbName & """><img src=""TN_" & lsThumbName & """ alt=""""></a></td>")
+                    lvAlbumFirstPage.Write("<td align=""center"" valign=""middle""><a href=""" & lsThumbName & """><img src=""TN_" & lsThumbName & """ alt=""""></a></td>")
                     'album.html DIV code
-                    lsAlbumFileHtml.Write(ControlChars.Tab & "<div class=""photosquare""><a href=""./album_files/page.html?imagenumber=" & (liFileNumber + liCopyCount).ToString & "&amp;home=album.html&amp;other=&amp;hist=#" & (liFileNumber + liCopyCount).ToString & """><img src=""./album_files/TN_" & lsThumbName & """ alt="""" /></a></div>" & ControlChars.NewLine)
+                    lvAlbumFileHtml.Write(ControlChars.Tab & "<div class=""photosquare""><a href=""./album_files/page.html?imagenumber=" & (liFileNumber + liCopyCount).ToString & "&amp;home=album.html&amp;other=&amp;hist=#" & (liFileNumber + liCopyCount).ToString & """><img src=""./album_files/TN_" & lsThumbName & """ alt="""" /></a></div>" & ControlChars.NewLine)
                 End If
             Next liCopyCount
-            lsAlbumFirstPage.Write("</tr><tr>" & ControlChars.NewLine)
+            lvAlbumFirstPage.Write("</tr><tr>" & ControlChars.NewLine)
         Next liFileNumber
         'Album.html ending code
-        lsAlbumFileHtml.Write(ControlChars.NewLine & "</body>" & ControlChars.NewLine & "</html>" & ControlChars.NewLine)
+        lvAlbumFileHtml.Write(ControlChars.NewLine & "</body>" & ControlChars.NewLine & "</html>" & ControlChars.NewLine)
         'page_01.html ending code
-        lsAlbumFirstPage.Write(ControlChars.CrLf & "</tr></table></body><!-- saved from url=(0014)about:internet --></html>" & ControlChars.CrLf)
+        lvAlbumFirstPage.Write(ControlChars.CrLf & "</tr></table></body><!-- saved from url=(0014)about:internet --></html>" & ControlChars.CrLf)
 
-        lsAlbumFileHtml.Close()
-        lsAlbumFirstPage.Close()
+        lvAlbumFileHtml.Close()
+        lvAlbumFirstPage.Close()
         StatusDisplaying()
     End Sub
 
