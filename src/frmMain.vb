@@ -526,14 +526,14 @@ Public Class frmMain
     Private Sub cmdCreateAlbum_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCreateAlbum.Click
         Dim cpvImage As Image
         Dim cpvResized As Image
-        Dim liPosition1 As Integer
-        Dim liPosition2 As Integer
+        Dim liNameStart As Integer
+        Dim liNameEnd As Integer
         Dim liFileNumber As Integer
         Dim lsFileName As String
         Dim lsThumbName As String
-        Dim lsJsString As String
-        Dim lsJsString2 As String
-        Dim lsJsString3 As String
+        Dim lsJsImages As String
+        Dim lsJsSizes As String
+        Dim lsThumbNames As String
         Dim lsSavedImageName As String
         Dim lsAlbumDir As String
         Dim lvAlbumFile As StreamWriter
@@ -549,8 +549,8 @@ Public Class frmMain
         liFiles = 0
         cpvImage = Nothing
         lsError = ""
-        lsJsString = "var gsIMAGES = new Array("
-        lsJsString2 = "var giSIZEXY = new Array("
+        lsJsImages = "var gsIMAGES = new Array("
+        lsJsSizes = "var giSIZEXY = new Array("
         '-Get the image size limits
         Try
             ' AllowThousands accepts "1,024" as 1024 under the current culture. Signs are not
@@ -616,16 +616,16 @@ Public Class frmMain
                 End If
                 cpvImage = New Bitmap(treFiles.Nodes.Item(liFileNumber).FullPath)
                 'Get file name
-                liPosition1 = treFiles.Nodes.Item(liFileNumber).FullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1
+                liNameStart = treFiles.Nodes.Item(liFileNumber).FullPath.LastIndexOf(Path.DirectorySeparatorChar) + 1
                 ' Keeps the text between the last backslash and the last dot and adds .jpg:
                 ' "C:\Pics\beach.png" becomes "beach.jpg". Sources sharing a base name write the
                 ' same output file. A name with no dot after the last backslash makes Substring
                 ' throw and is reported as Could not open.
-                lsFileName = treFiles.Nodes.Item(liFileNumber).FullPath.Substring(liPosition1, treFiles.Nodes.Item(liFileNumber).FullPath.LastIndexOf(".") - liPosition1)
+                lsFileName = treFiles.Nodes.Item(liFileNumber).FullPath.Substring(liNameStart, treFiles.Nodes.Item(liFileNumber).FullPath.LastIndexOf(".") - liNameStart)
                 lsFileName &= ".jpg"
                 ' The name is listed in gsIMAGES before saving, so it stays listed even if the
                 ' save fails.
-                lsJsString &= """" & lsFileName & """, " & ControlChars.NewLine
+                lsJsImages &= """" & lsFileName & """, " & ControlChars.NewLine
                 lsSavedImageName = lsAlbumDir & lsFileName
                 'If necessary, re-size and save full image
                 If (cpvImage.Width > lvImageMaxSize.Width Or _
@@ -642,7 +642,7 @@ Public Class frmMain
                     lvImageFinalSize = ResizeDimensions(cpvImage.Size, lvImageMaxSize, chkImageAdaptive.Checked)
                     ' giSIZEXY is a flat list of width, height pairs, so image i's size sits at 2i
                     ' and 2i+1.
-                    lsJsString2 &= lvImageFinalSize.Width.ToString & ", " & lvImageFinalSize.Height.ToString & ", " & ControlChars.NewLine
+                    lsJsSizes &= lvImageFinalSize.Width.ToString & ", " & lvImageFinalSize.Height.ToString & ", " & ControlChars.NewLine
                     cpvResized = ResizePicture(cpvImage, lvImageFinalSize)
                     If SavePicture(cpvResized, lsSavedImageName, ImageFormat.Jpeg, sldImageQuality.Value) Then
                         liFiles += 1
@@ -652,7 +652,7 @@ Public Class frmMain
                     If Not cpvResized Is cpvImage Then cpvResized.Dispose()
                 Else
                     'Resizing/reformatting is not necessary
-                    lsJsString2 &= cpvImage.Width.ToString & ", " & cpvImage.Height.ToString & ", " & ControlChars.NewLine
+                    lsJsSizes &= cpvImage.Width.ToString & ", " & cpvImage.Height.ToString & ", " & ControlChars.NewLine
                     If SavePicture(cpvImage, lsSavedImageName, ImageFormat.Jpeg, sldImageQuality.Value) Then
                         liFiles += 1
                     Else
@@ -678,15 +678,15 @@ Public Class frmMain
         End If
         ' Each entry ends with a comma, a space and CrLf. So this trims the last separator, if
         ' any entry was added, before closing the array.
-        lsJsString = lsJsString.TrimEnd(","c, " "c, ControlChars.Cr, ControlChars.Lf) & ");" & ControlChars.CrLf
-        lsJsString2 = lsJsString2.TrimEnd(","c, " "c, ControlChars.Cr, ControlChars.Lf) & ");"
+        lsJsImages = lsJsImages.TrimEnd(","c, " "c, ControlChars.Cr, ControlChars.Lf) & ");" & ControlChars.CrLf
+        lsJsSizes = lsJsSizes.TrimEnd(","c, " "c, ControlChars.Cr, ControlChars.Lf) & ");"
         'The photos.js file must be written otherwise nothing will work
         lvAlbumFile = New StreamWriter(lsAlbumDir & "photos.js", False)
         lvAlbumFile.Write("// Constant variables that are required by ""album.js"", but vary from album to album" & ControlChars.NewLine & _
                             ControlChars.Tab & ControlChars.Tab & "var gsDEFAULT_IMAGE = ""0"";" & ControlChars.NewLine & _
                             ControlChars.Tab & ControlChars.Tab & "var gsDEFAULT_HOME = ""album.html"";" & ControlChars.NewLine & _
                             ControlChars.Tab & ControlChars.Tab & "var gsDEFAULT_OTHER = """";" & ControlChars.NewLine)
-        lvAlbumFile.Write(lsJsString & lsJsString2)
+        lvAlbumFile.Write(lsJsImages & lsJsSizes)
         lvAlbumFile.Close()
         If lsError.Length > 0 Then
             MessageBox.Show("The following errors occurred during processing:" & lsError, "Error...", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -718,20 +718,20 @@ Public Class frmMain
         ' a.jpg", CrLf "b.jpg", CrLf " and each pass below takes the text before the 6-character
         ' separator and removes both. With no image saved the list is not read.
         If liFiles > 0 Then
-            lsJsString3 = lsJsString
-            lsJsString3 = lsJsString3.Remove(0, 26)
-            lsJsString3 = lsJsString3.Remove(lsJsString3.Length - 5, 5)
-            lsJsString3 &= """, " & ControlChars.NewLine & """"
+            lsThumbNames = lsJsImages
+            lsThumbNames = lsThumbNames.Remove(0, 26)
+            lsThumbNames = lsThumbNames.Remove(lsThumbNames.Length - 5, 5)
+            lsThumbNames &= """, " & ControlChars.NewLine & """"
         End If
-        liPosition2 = 0
+        liNameEnd = 0
         ' Five thumbnails per table row. The inner check stops at liFiles, the count of full
         ' images saved.
         For liFileNumber = 0 To liFiles Step 5
             For liCopyCount = 0 To 4
                 If liFileNumber + liCopyCount < liFiles Then
-                    liPosition2 = lsJsString3.IndexOf(""", " & ControlChars.NewLine & """")
-                    lsThumbName = lsJsString3.Substring(0, liPosition2)
-                    lsJsString3 = lsJsString3.Remove(0, liPosition2 + 6)
+                    liNameEnd = lsThumbNames.IndexOf(""", " & ControlChars.NewLine & """")
+                    lsThumbName = lsThumbNames.Substring(0, liNameEnd)
+                    lsThumbNames = lsThumbNames.Remove(0, liNameEnd + 6)
                     'Album page 1 table cell code
                     lvAlbumFirstPage.Write("<td align=""center"" valign=""middle""><a href=""" & lsThumbName & """><img src=""TN_" & lsThumbName & """ alt=""""></a></td>")
                     'album.html DIV code
