@@ -718,8 +718,7 @@ Public Class frmMain
         ' a.jpg", CrLf "b.jpg", CrLf " and each pass below takes the text before the 6-character
         ' separator and removes both. With no image saved the list is not read.
         If liFiles > 0 Then
-            lsThumbNames = lsJsImages
-            lsThumbNames = lsThumbNames.Remove(0, 26)
+            lsThumbNames = lsJsImages.Remove(0, 26)
             lsThumbNames = lsThumbNames.Remove(lsThumbNames.Length - 5, 5)
             lsThumbNames &= """, " & ControlChars.NewLine & """"
         End If
