@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Create Album (job 10) through frmMain: what it writes, and the checks that stop it first.
+''' Create Album through frmMain: what it writes, and the checks that stop it first.
 ''' </summary>
 Public Class AlbumTests
     ''' <summary>
