@@ -662,8 +662,9 @@ Public Class frmMain
                 'Create and save the thumbnail
                 lvImageFinalSize = ResizeDimensions(cpvImage.Size, lvThumbMaxSize, True)
                 If Not chkThumbAspectRatio.Checked Then lvImageFinalSize = lvThumbMaxSize
-                ' Thumbnails always use the adaptive fit, whatever the Adaptive box says, and
-                ' share the image quality setting.
+                ' Thumbnails use the adaptive fit, whatever the Adaptive box says, or exactly the
+                ' Maximum Thumbnail Size when Maintain Aspect Ratio is off. They share the image
+                ' quality setting.
                 cpvResized = ResizePicture(cpvImage, lvImageFinalSize)
                 If SavePicture(cpvResized, lsAlbumDir & "TN_" & lsFileName, ImageFormat.Jpeg, sldImageQuality.Value) = False Then
                     lsError &= ControlChars.NewLine & "Could not save thumbnail: TN_" & lsSavedImageName
